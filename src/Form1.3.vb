@@ -1,4 +1,139 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+#Region " Start "
+
+    ' Checked once the form has loaded and shows: under Mono, Application.Exit inside Load leaves
+    ' the window half made.
+    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+        IsInstanceRunning()
+    End Sub
+
+    ''' <summary>
+    ''' Asks the device for its DEVICE_ID and returns the preset ID, "-" and the platform ID, each
+    ''' byte as two upper-case hex digits.
+    ''' </summary>
+    Private Function GetDeviceID() As String
+        Dim outbuff(19) As Byte
+        Dim dwOutBytes As Integer
+        BitConverter.GetBytes(outbuff.Length).CopyTo(outbuff, 0)
+        Do While Not KernelIoControl(IOCTL_HAL_GET_DEVICEID, IntPtr.Zero, 0, outbuff, outbuff.Length, dwOutBytes)
+            Dim myError As Integer = Marshal.GetLastWin32Error()
+            If myError = ERROR_INSUFFICIENT_BUFFER Then
+                ' dwSize now holds the size that the whole DEVICE_ID needs
+                ReDim outbuff(BitConverter.ToInt32(outbuff, 0) - 1)
+                BitConverter.GetBytes(outbuff.Length).CopyTo(outbuff, 0)
+            ElseIf myError = ERROR_NOT_SUPPORTED Then
+                Throw New NotSupportedException("IOCTL_HAL_GET_DEVICEID is not supported on this device")
+            Else
+                Throw New System.ComponentModel.Win32Exception(myError)
+            End If
+        Loop
+        Return hexBytes(outbuff, 4) & "-" & hexBytes(outbuff, 12)
+    End Function
+
+    ' The bytes whose offset and length (Int32 each) stand at myAt in a DEVICE_ID, in hex.
+    Private Function hexBytes(ByVal myDeviceID() As Byte, ByVal myAt As Integer) As String
+        Return BitConverter.ToString(myDeviceID, BitConverter.ToInt32(myDeviceID, myAt), _
+            BitConverter.ToInt32(myDeviceID, myAt + 4)).Replace("-", "")
+    End Function
+
+    ''' <summary>
+    ''' Loads the items, the customers and the settings. In trial mode only the first 5 items and
+    ''' the first 5 customers are loaded.
+    ''' </summary>
+    Sub updateOrig()
+        Dim myLimit As Integer = IIf(myLicenseOK = "no", 5, Integer.MaxValue)
+        Dim myLines() As String = readLines("items")
+        For i As Integer = 0 To Math.Min(myLines.Length, myLimit) - 1
+            Dim myItem() As String = myLines(i).Split(","c)
+            cmbItemsDesc.Items.Add(myItem(1))
+            cmbItems.Items.Add(myLines(i))
+            lstHistoryItems.Items.Add(myItem(0) & " " & myItem(1) & " " & myItem(2))
+        Next
+        myLines = readLines("customers")
+        For i As Integer = 0 To Math.Min(myLines.Length, myLimit) - 1
+            Dim myCustomer() As String = myLines(i).Split(","c)
+            cmbCustomer.Items.Add(myCustomer(0))
+            cmbCustomerInfo.Items.Add(myCustomer(1))
+        Next
+        Dim mySettings(7) As String
+        myLines = readLines("settings")
+        Array.Copy(myLines, mySettings, Math.Min(myLines.Length, 8))
+        myTAX = mySettings(0)
+        myMessage1 = mySettings(1)
+        myMessage2 = mySettings(2)
+        myMessage3 = mySettings(3)
+        myMessage4 = mySettings(4)
+        myMessage5 = mySettings(5)
+        myMessage6 = mySettings(6)
+        myMessage7 = mySettings(7)
+    End Sub
+
+    ' The lines of \POS_Everywhere\<myFile>.txt; none, with a message, when it can't be read.
+    Private Function readLines(ByVal myFile As String) As String()
+        Try
+            Return File.ReadAllLines("\POS_Everywhere\" & myFile & ".txt")
+        Catch
+            MsgBox("Cannot read " & myFile & " file, please load your " & myFile & ".")
+            Return New String() {}
+        End Try
+    End Function
+
+    ''' <summary>A fresh receipt, numbered from invoice.txt (1 when there is none).</summary>
+    Sub getInvoice()
+        Dim myInvoice As String = "1"
+        If File.Exists("\POS_Everywhere\invoice.txt") Then myInvoice = File.ReadAllText("\POS_Everywhere\invoice.txt").Trim
+        txtInvoice.Text = myInvoice
+        lblInvoice.Text = "#" & myInvoice
+        txtQTY.Text = "1"
+        txtTotal.Text = "0.00"
+        txtTaxed.Text = "0.00"
+        txtSaved.Text = "start"
+    End Sub
+
+    ''' <summary>The saved receipts' invoice numbers, in number order, for Reprint Receipt.</summary>
+    Sub getReprints()
+        cmbInvoices.Items.Clear()
+        If Not Directory.Exists("\POS_Everywhere\Receipts") Then Exit Sub
+        For Each myInvoice In Directory.GetFiles("\POS_Everywhere\Receipts", "*.txt"). _
+                Select(Function(f) Path.GetFileNameWithoutExtension(f)).OrderBy(Function(n) Val(n))
+            cmbInvoices.Items.Add(myInvoice)
+        Next
+    End Sub
+
+    ''' <summary>Save while the receipt is unsaved, Print once it is saved.</summary>
+    Sub okButton()
+        btnSave.Enabled = txtSaved.Text <> "yes"
+        btnPrint.Enabled = txtSaved.Text = "yes"
+    End Sub
+
+    ''' <summary>Shows how many receipts sales.txt holds and their total.</summary>
+    Sub currentSales()
+        Dim myReceipts As Integer
+        Dim myTotal As Double = salesTotal(myReceipts)
+        If myReceipts = 0 Then
+            lblSend.Text = "No current sales"
+        Else
+            lblSend.Text = "Current sales:" & vbNewLine & myReceipts & " receipts" & vbNewLine & "Total " & Format(myTotal, "0.00")
+        End If
+    End Sub
+
+    ' The total of sales.txt (qty x price of each line), and in myReceipts its number of invoices.
+    Private Function salesTotal(ByRef myReceipts As Integer) As Double
+        Dim myInvoices As New List(Of String)
+        Dim myTotal As Double = 0
+        If File.Exists("\POS_Everywhere\sales.txt") Then
+            For Each myLine In File.ReadAllLines("\POS_Everywhere\sales.txt")
+                Dim mySale() As String = myLine.Split(","c)
+                If Not myInvoices.Contains(mySale(0)) Then myInvoices.Add(mySale(0))
+                myTotal += Val(mySale(3)) * Val(mySale(4))
+            Next
+        End If
+        myReceipts = myInvoices.Count
+        Return myTotal
+    End Function
+
+#End Region
+
 End Class
