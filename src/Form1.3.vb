@@ -136,4 +136,81 @@ Partial Public Class Form1
 
 #End Region
 
+#Region " Setup and printing "
+
+    Private Const GENERIC_WRITE As Integer = &H40000000
+    Private Const OPEN_EXISTING As Integer = 3
+
+    ' Save: printer.txt in the order the constructor reads it.
+    Private Sub btnPrinterSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrinterSave.Click
+        File.WriteAllLines("\POS_Everywhere\printer.txt", New String() {txtPrinter.Text, txtPort.Text, cmbSize.Text, cmbConnection.Text, cmbModel.Text})
+    End Sub
+
+    Private Sub btnPrnterTest_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrnterTest.Click
+        printText("POS Everywhere printer test" & vbNewLine & "Printer: " & txtPrinter.Text & " port " & txtPort.Text & vbNewLine & _
+            "Connection: " & cmbConnection.Text & vbNewLine & "Model: " & cmbModel.Text & vbNewLine & _
+            "Width: " & cmbSize.Text & " (" & receiptWidth() & " characters)" & vbNewLine)
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Application.Exit()
+    End Sub
+
+    ' Characters a receipt line holds: 4" 64, 3" 48, 2" 32.
+    Private Function receiptWidth() As Integer
+        Select Case cmbSize.Text
+            Case "4"""
+                Return 64
+            Case "2"""
+                Return 32
+            Case Else
+                Return 48
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Sends the text to the printer by the connection chosen on the Setup tab. A printer that
+    ''' can't be reached is reported, and the program goes on.
+    ''' </summary>
+    Sub printText(ByVal myText As String)
+        Dim myBytes() As Byte = System.Text.Encoding.ASCII.GetBytes(myText)
+        Try
+            If cmbConnection.Text = "Network / TCP-IP" Then
+                Using myPrinter As New System.Net.Sockets.TcpClient(txtPrinter.Text, CInt(txtPort.Text))
+                    myPrinter.GetStream().Write(myBytes, 0, myBytes.Length)
+                End Using
+            ElseIf cmbConnection.Text = "BlueTooth" Then
+                outfileHandler = CreateFile(txtPort.Text, GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
+                If outfileHandler = -1 Then Throw New IOException("cannot open port " & txtPort.Text)
+                Try
+                    If Not WriteFile(outfileHandler, myBytes, myBytes.Length, numReadWrite, 0) Then Throw New IOException("cannot write to port " & txtPort.Text)
+                Finally
+                    CloseHandle(outfileHandler)
+                End Try
+            ElseIf cmbConnection.Text.StartsWith("Serial") Then
+                Dim myRate As Integer
+                Select Case cmbConnection.Text.Split(" "c, ","c)(1)
+                    Case "9600"
+                        myRate = 9600
+                    Case "19.2k"
+                        myRate = 19200
+                    Case "56k"
+                        myRate = 57600
+                    Case Else
+                        myRate = 115200
+                End Select
+                Using myPort As New SerialPort(txtPort.Text, myRate, Parity.None, 8, StopBits.One)
+                    myPort.Open()
+                    myPort.Write(myBytes, 0, myBytes.Length)
+                End Using
+            Else
+                MsgBox("please setup your printer")
+            End If
+        Catch ex As Exception
+            MsgBox("Printer error: " & ex.Message)
+        End Try
+    End Sub
+
+#End Region
+
 End Class
