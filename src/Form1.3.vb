@@ -213,4 +213,155 @@ Partial Public Class Form1
 
 #End Region
 
+#Region " Receipt and Items tabs: a sale "
+
+    Private Sub cmbItemsDesc_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbItemsDesc.SelectedIndexChanged
+        If cmbItemsDesc.SelectedIndex < 0 Then Exit Sub
+        cmbItems.SelectedIndex = cmbItemsDesc.SelectedIndex
+        Dim myItem() As String = cmbItems.Text.Split(","c)
+        lblDescription.Text = myItem(1) & " " & myItem(2)
+    End Sub
+
+    Private Sub cmbCustomer_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbCustomer.SelectedIndexChanged
+        cmbCustomerInfo.SelectedIndex = cmbCustomer.SelectedIndex
+    End Sub
+
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
+        addItem(cmbItemsDesc.SelectedIndex, txtQTY.Text)
+    End Sub
+
+    ' Adds the item whose code the scanner typed into txtScan, and readies txtScan for the next.
+    Private Sub btnScan_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnScan.Click
+        Dim myIndex As Integer = -1
+        For i As Integer = 0 To cmbItems.Items.Count - 1
+            If cmbItems.Items(i).ToString.Split(","c)(0) = txtScan.Text.Trim Then myIndex = i
+        Next
+        If myIndex < 0 Then
+            MsgBox("Unknown item code: " & txtScan.Text)
+        Else
+            addItem(myIndex, txtQTY.Text)
+        End If
+        txtScan.Text = ""
+        txtScan.Focus()
+    End Sub
+
+    Private Sub btnHistoryOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHistoryOK.Click
+        addItem(lstHistoryItems.SelectedIndex, IIf(txtHistory.Text = "", "1", txtHistory.Text))
+    End Sub
+
+    ' Adds the item at myIndex of the item lists to the receipt, myQTY of it.
+    Private Sub addItem(ByVal myIndex As Integer, ByVal myQTY As String)
+        If myIndex < 0 Then
+            MsgBox("Please choose an item.")
+        ElseIf Not IsNumeric(myQTY) OrElse Val(myQTY) <= 0 Then
+            MsgBox("Please enter a quantity above 0.")
+        Else
+            Dim myItem() As String = cmbItems.Items(myIndex).ToString.Split(","c)
+            Dim myCount As String = Trim(Str(Val(myQTY)))
+            lstItemsDesc.Items.Add(myCount & " x " & myItem(1) & " " & Format(Val(myCount) * Val(myItem(2)), "0.00"))
+            lstItems.Items.Add(myItem(0) & "," & myCount & "," & myItem(2))
+            updateTotals()
+        End If
+    End Sub
+
+    Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemove.Click
+        Dim myIndex As Integer = lstItemsDesc.SelectedIndex
+        If myIndex < 0 Then Exit Sub
+        lstItemsDesc.Items.RemoveAt(myIndex)
+        lstItems.Items.RemoveAt(myIndex)
+        updateTotals()
+    End Sub
+
+    Private Sub btnUp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUp.Click
+        moveLine(-1)
+    End Sub
+
+    Private Sub btnDown_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDown.Click
+        moveLine(1)
+    End Sub
+
+    ' Moves the selected receipt line myStep places, in both lists.
+    Private Sub moveLine(ByVal myStep As Integer)
+        Dim myIndex As Integer = lstItemsDesc.SelectedIndex
+        If myIndex < 0 OrElse myIndex + myStep < 0 OrElse myIndex + myStep >= lstItems.Items.Count Then Exit Sub
+        For Each myList As ListBox In New ListBox() {lstItemsDesc, lstItems}
+            Dim myLine As Object = myList.Items(myIndex)
+            myList.Items.RemoveAt(myIndex)
+            myList.Items.Insert(myIndex + myStep, myLine)
+        Next
+        lstItemsDesc.SelectedIndex = myIndex + myStep
+    End Sub
+
+    ' txtTotal: the sum of qty x price; txtTaxed: that plus myTAX percent.
+    Private Sub updateTotals()
+        Dim myTotal As Double = 0
+        For Each myLine As String In lstItems.Items
+            Dim mySold() As String = myLine.Split(","c)
+            myTotal += Val(mySold(1)) * Val(mySold(2))
+        Next
+        txtTotal.Text = Format(myTotal, "0.00")
+        txtTaxed.Text = Format(myTotal * (1 + Val(myTAX) / 100), "0.00")
+    End Sub
+
+    ''' <summary>
+    ''' Saves the receipt as printed to Receipts\, its lines to sales.txt and the next invoice
+    ''' number to invoice.txt.
+    ''' </summary>
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
+        If lstItems.Items.Count = 0 Then
+            MsgBox("Nothing to save, please add an item.")
+            Exit Sub
+        End If
+        Directory.CreateDirectory("\POS_Everywhere\Receipts")
+        File.WriteAllText("\POS_Everywhere\Receipts\" & txtInvoice.Text & ".txt", receiptText())
+        Dim mySales As New List(Of String)
+        For Each myLine As String In lstItems.Items
+            mySales.Add(txtInvoice.Text & "," & cmbCustomer.Text & "," & myLine & "," & cmbPayment.Text)
+        Next
+        File.AppendAllLines("\POS_Everywhere\sales.txt", mySales)
+        File.WriteAllText("\POS_Everywhere\invoice.txt", CStr(Val(txtInvoice.Text) + 1))
+        txtSaved.Text = "yes"
+        getReprints()
+        currentSales()
+        okButton()
+    End Sub
+
+    ' The receipt: heading, invoice with date and time, customer, a line per item, totals, payment.
+    Private Function receiptText() As String
+        Dim myWidth As Integer = receiptWidth()
+        Dim myText As String = ""
+        For Each myMessage In New String() {myMessage1, myMessage2, myMessage3, myMessage4, myMessage5, myMessage6, myMessage7}
+            If myMessage <> "" Then myText &= myMessage & vbNewLine
+        Next
+        myText &= edgeLine("Invoice " & txtInvoice.Text, Now.ToString("yyyy-MM-dd HH:mm"), myWidth)
+        If cmbCustomer.Text <> "" Then myText &= cmbCustomer.Text & vbNewLine & cmbCustomerInfo.Text & vbNewLine
+        For Each myLine As String In lstItemsDesc.Items
+            Dim myCut As Integer = myLine.LastIndexOf(" "c)
+            myText &= edgeLine(myLine.Substring(0, myCut), myLine.Substring(myCut + 1), myWidth)
+        Next
+        Return myText & edgeLine("Total", txtTotal.Text, myWidth) & edgeLine("Total +tax", txtTaxed.Text, myWidth) & _
+            edgeLine("Payment", cmbPayment.Text, myWidth)
+    End Function
+
+    ' A line myWidth wide: myLeft, cut where it must be, and myRight at the right edge.
+    Private Function edgeLine(ByVal myLeft As String, ByVal myRight As String, ByVal myWidth As Integer) As String
+        Dim myRoom As Integer = Math.Max(myWidth - myRight.Length - 1, 0)
+        Return Microsoft.VisualBasic.Left(myLeft, myRoom).PadRight(myRoom + 1) & myRight & vbNewLine
+    End Function
+
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrint.Click
+        printText(File.ReadAllText("\POS_Everywhere\Receipts\" & txtInvoice.Text & ".txt"))
+    End Sub
+
+    Private Sub btnNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNew.Click
+        lstItemsDesc.Items.Clear()
+        lstItems.Items.Clear()
+        cmbCustomer.SelectedIndex = -1
+        cmbPayment.Text = ""
+        getInvoice()
+        okButton()
+    End Sub
+
+#End Region
+
 End Class
