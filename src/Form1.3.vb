@@ -300,7 +300,7 @@ Partial Public Class Form1
             myTotal += Val(mySold(1)) * Val(mySold(2))
         Next
         txtTotal.Text = Format(myTotal, "0.00")
-        txtTaxed.Text = Format(myTotal * (1 + Val(myTAX) / 100), "0.00")
+        txtTaxed.Text = Format(taxed(myTotal), "0.00")
     End Sub
 
     ''' <summary>
@@ -360,6 +360,53 @@ Partial Public Class Form1
         cmbPayment.Text = ""
         getInvoice()
         okButton()
+    End Sub
+
+#End Region
+
+#Region " Files and Stats tab "
+
+    ' myTotal plus myTAX percent.
+    Private Function taxed(ByVal myTotal As Double) As Double
+        Return myTotal * (1 + Val(myTAX) / 100)
+    End Function
+
+    Private Sub btnRePrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRePrint.Click
+        Dim myReceipt As String = "\POS_Everywhere\Receipts\" & cmbInvoices.Text & ".txt"
+        If cmbInvoices.Text = "" OrElse Not File.Exists(myReceipt) Then
+            MsgBox("Receipt not found, please choose a saved invoice.")
+        Else
+            printText(File.ReadAllText(myReceipt))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Closes the current sales: the recap goes to recap.txt and the printer, and sales.txt is
+    ''' renamed with the date and time, ready for transfer to the office PC.
+    ''' </summary>
+    Private Sub btnNewFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewFile.Click
+        Dim myReceipts As Integer
+        Dim myTotal As Double = salesTotal(myReceipts)
+        If myReceipts = 0 Then
+            MsgBox("No current sales to close.")
+            Exit Sub
+        End If
+        Dim myWidth As Integer = receiptWidth()
+        Dim myRecap As String = "Sales recap" & vbNewLine & edgeLine("Closed", Now.ToString("yyyy-MM-dd HH:mm"), myWidth) & _
+            edgeLine("Receipts", CStr(myReceipts), myWidth) & edgeLine("Total", Format(myTotal, "0.00"), myWidth) & _
+            edgeLine("Total +tax", Format(taxed(myTotal), "0.00"), myWidth)
+        File.WriteAllText("\POS_Everywhere\recap.txt", myRecap)
+        printText(myRecap)
+        File.Move("\POS_Everywhere\sales.txt", "\POS_Everywhere\sales-" & Now.ToString("yyyyMMdd-HHmmss") & ".txt")
+        currentSales()
+    End Sub
+
+    Private Sub btnRecap_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRecap.Click
+        If File.Exists("\POS_Everywhere\recap.txt") Then
+            printText(File.ReadAllText("\POS_Everywhere\recap.txt"))
+        Else
+            MsgBox("No sales recap yet.")
+        End If
     End Sub
 
 #End Region
