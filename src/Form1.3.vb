@@ -146,13 +146,13 @@ Partial Public Class Form1
         File.WriteAllLines("\POS_Everywhere\printer.txt", New String() {txtPrinter.Text, txtPort.Text, cmbSize.Text, cmbConnection.Text, cmbModel.Text})
     End Sub
 
-    Private Sub btnPrnterTest_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrnterTest.Click
+    Private Sub btnPrinterTest_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrinterTest.Click
         printText("POS Everywhere printer test" & vbNewLine & "Printer: " & txtPrinter.Text & " port " & txtPort.Text & vbNewLine & _
             "Connection: " & cmbConnection.Text & vbNewLine & "Model: " & cmbModel.Text & vbNewLine & _
             "Width: " & cmbSize.Text & " (" & receiptWidth() & " characters)" & vbNewLine)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Private Sub btnExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit.Click
         Application.Exit()
     End Sub
 

@@ -72,7 +72,7 @@ Partial Public Class Form1
         Me.lblSend = New System.Windows.Forms.Label()
         Me.btnNewFile = New System.Windows.Forms.Button()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
-        Me.btnPrnterTest = New System.Windows.Forms.Button()
+        Me.btnPrinterTest = New System.Windows.Forms.Button()
         Me.cmbConnection = New System.Windows.Forms.ComboBox()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txtPort = New System.Windows.Forms.TextBox()
@@ -80,7 +80,7 @@ Partial Public Class Form1
         Me.cmbModel = New System.Windows.Forms.ComboBox()
         Me.cmbSize = New System.Windows.Forms.ComboBox()
         Me.txtPrinter = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnExit = New System.Windows.Forms.Button()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -594,7 +594,7 @@ Partial Public Class Form1
         'TabPage1
         '
         Me.TabPage1.Controls.Add(Me.Label9)
-        Me.TabPage1.Controls.Add(Me.btnPrnterTest)
+        Me.TabPage1.Controls.Add(Me.btnPrinterTest)
         Me.TabPage1.Controls.Add(Me.cmbConnection)
         Me.TabPage1.Controls.Add(Me.Label8)
         Me.TabPage1.Controls.Add(Me.txtPort)
@@ -602,7 +602,7 @@ Partial Public Class Form1
         Me.TabPage1.Controls.Add(Me.cmbModel)
         Me.TabPage1.Controls.Add(Me.cmbSize)
         Me.TabPage1.Controls.Add(Me.txtPrinter)
-        Me.TabPage1.Controls.Add(Me.Button1)
+        Me.TabPage1.Controls.Add(Me.btnExit)
         Me.TabPage1.Controls.Add(Me.Label3)
         Me.TabPage1.Controls.Add(Me.Label6)
         Me.TabPage1.Controls.Add(Me.Label5)
@@ -611,11 +611,11 @@ Partial Public Class Form1
         Me.TabPage1.Size = New System.Drawing.Size(232, 242)
         Me.TabPage1.Text = "Setup"
         '
-        'btnPrnterTest
+        'btnPrinterTest
         '
-        Me.btnPrnterTest.Location = New System.Drawing.Point(96, 216)
-        Me.btnPrnterTest.Size = New System.Drawing.Size(40, 22)
-        Me.btnPrnterTest.Text = "Test"
+        Me.btnPrinterTest.Location = New System.Drawing.Point(96, 216)
+        Me.btnPrinterTest.Size = New System.Drawing.Size(40, 22)
+        Me.btnPrinterTest.Text = "Test"
         '
         'cmbConnection
         '
@@ -668,11 +668,11 @@ Partial Public Class Form1
         Me.txtPrinter.Size = New System.Drawing.Size(129, 22)
         Me.txtPrinter.Text = ""
         '
-        'Button1
+        'btnExit
         '
-        Me.Button1.Location = New System.Drawing.Point(184, 216)
-        Me.Button1.Size = New System.Drawing.Size(40, 22)
-        Me.Button1.Text = "Exit"
+        Me.btnExit.Location = New System.Drawing.Point(184, 216)
+        Me.btnExit.Size = New System.Drawing.Size(40, 22)
+        Me.btnExit.Text = "Exit"
         '
         'Label3
         '

@@ -47,7 +47,7 @@ Partial Public Class Form1
     Friend WithEvents lblSend As System.Windows.Forms.Label
     Friend WithEvents btnNewFile As System.Windows.Forms.Button
     Friend WithEvents cmbModel As System.Windows.Forms.ComboBox
-    Friend WithEvents btnPrnterTest As System.Windows.Forms.Button
+    Friend WithEvents btnPrinterTest As System.Windows.Forms.Button
     Friend WithEvents cmbConnection As System.Windows.Forms.ComboBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents btnPrinterSave As System.Windows.Forms.Button
@@ -80,7 +80,7 @@ Partial Public Class Form1
     Friend WithEvents txtScan As System.Windows.Forms.TextBox
     Friend WithEvents cmbPayment As System.Windows.Forms.ComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents txtPrinter As System.Windows.Forms.TextBox
     Friend WithEvents btnNew As System.Windows.Forms.Button
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage

@@ -21,7 +21,7 @@ Public Class PrinterTests
         Dim form = Started()
         form.cmbSize.Text = "4"""
         Dim said As List(Of String) = Nothing
-        Dim text = Printed(form, Sub() Click(form.btnPrnterTest), said)
+        Dim text = Printed(form, Sub() Click(form.btnPrinterTest), said)
         Assert.Empty(said)
         Assert.StartsWith("POS Everywhere printer test" & vbNewLine & "Printer: 127.0.0.1 port " & form.txtPort.Text, text)
         Assert.Contains("Connection: Network / TCP-IP", text)
@@ -35,7 +35,7 @@ Public Class PrinterTests
         Dim port = Path.GetTempFileName()
         form.cmbConnection.Text = "BlueTooth"
         form.txtPort.Text = port
-        Assert.Empty(Said(Sub() Click(form.btnPrnterTest)))
+        Assert.Empty(Said(Sub() Click(form.btnPrinterTest)))
         Assert.StartsWith("POS Everywhere printer test" & vbNewLine, File.ReadAllText(port))
         File.Delete(port)
     End Sub
@@ -45,7 +45,7 @@ Public Class PrinterTests
         LaySamples()
         Dim form = Started()
         form.cmbConnection.Text = ""
-        Assert.Equal({"please setup your printer"}, Said(Sub() Click(form.btnPrnterTest)))
+        Assert.Equal({"please setup your printer"}, Said(Sub() Click(form.btnPrinterTest)))
         Dim closed As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         closed.Start()
         Dim port = CType(closed.LocalEndpoint, Net.IPEndPoint).Port
@@ -53,11 +53,11 @@ Public Class PrinterTests
         form.cmbConnection.Text = "Network / TCP-IP"
         form.txtPrinter.Text = "127.0.0.1"
         form.txtPort.Text = CStr(port)
-        Assert.StartsWith("Printer error: ", Said(Sub() Click(form.btnPrnterTest)).Single())
+        Assert.StartsWith("Printer error: ", Said(Sub() Click(form.btnPrinterTest)).Single())
         form.cmbConnection.Text = "BlueTooth"
         form.txtPort.Text = "/nonexistent/port"
-        Assert.Equal({"Printer error: cannot open port /nonexistent/port"}, Said(Sub() Click(form.btnPrnterTest)))
+        Assert.Equal({"Printer error: cannot open port /nonexistent/port"}, Said(Sub() Click(form.btnPrinterTest)))
         form.cmbConnection.Text = "Serial 9600, N, 1, NONE"
-        Assert.StartsWith("Printer error: ", Said(Sub() Click(form.btnPrnterTest)).Single())
+        Assert.StartsWith("Printer error: ", Said(Sub() Click(form.btnPrinterTest)).Single())
     End Sub
 End Class
