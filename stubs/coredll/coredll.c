@@ -1,5 +1,5 @@
 /* Stand-in for the Pocket PC's native coredll.dll: the calls that Form1 declares, built with gcc into
-   libcoredll.so (copied as libCoreDll.so too), over this machine's files. Form1's declarations set no
+   libcoredll.so (copied as libCoreDll.dll.so too), over this machine's files. Form1's declarations set no
    CharSet, so Mono hands the strings in as char*. */
 #include <errno.h>
 #include <fcntl.h>
