@@ -68,7 +68,7 @@ Partial Public Class Form1
             objWriter.WriteLine(myWhatever)
             objWriter.Close()
         Catch ex As Exception
-            MessageBox.Show("Error getting device ID " & ex.Message.ToString)
+            MessageBox.Show("Error getting device ID " & ex.Message)
         End Try
         'this reads the license key from license file and compares to computed license key for this computer
         Try
