@@ -59,7 +59,7 @@ Partial Public Class Form1
         Next
         Dim mySettings(7) As String
         myLines = readLines("settings")
-        Array.Copy(myLines, mySettings, Math.Min(myLines.Length, 8))
+        Array.Copy(myLines, mySettings, Math.Min(myLines.Length, mySettings.Length))
         myTAX = mySettings(0)
         myMessage1 = mySettings(1)
         myMessage2 = mySettings(2)
